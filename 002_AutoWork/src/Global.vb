@@ -1,0 +1,42 @@
+Imports VelleVik
+
+Module Variety
+
+    '全局变量定义
+    Public Logger As New SeldaVio.MainCore
+    Public config As AWConfiguration
+    Public UITick As Integer = 0
+    Public Action As Boolean = False
+    Public MyUser As UserBase
+    Public Instant As Boolean = False
+    Public OnSystem As Boolean = False
+    Public LoginThread, GlobalTimer As Threading.Thread
+    ''' <summary>
+    ''' Each array starts with one element, at index 0.
+    ''' </summary>
+    Public IDA(0) As String
+    Public AT(0), CT(0) As Integer
+    Public InitRefresh As Boolean = True
+
+End Module
+
+Module Message
+
+    ''' <summary>
+    ''' Stored as "&lt;position&gt;message", for example "&lt;GET.Method&gt;timed out"; any failure
+    ''' while logging is swallowed so callers never see it.
+    ''' </summary>
+    Public Sub AddError(ErrorMessage As String, ePosition As String)
+        Try
+            Variety.Logger.AddRecord("Error", "<" & ePosition & ">" & ErrorMessage)
+        Catch ex As Exception
+        End Try
+    End Sub
+    Public Sub AddEvent(EventMessage As String)
+        Try
+            Variety.Logger.AddRecord("Event", EventMessage)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+End Module
