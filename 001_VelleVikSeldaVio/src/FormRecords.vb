@@ -47,7 +47,7 @@ Public Class FormRecords
                 Dim HaveCommom As Boolean = False
 
                 '遍历所有需要展示的种类
-                For Each Filter In SelectedFilter
+                For Each Filter As String In SelectedFilter
                     If Filter = Record.LogType Then
                         HaveCommom = True
                         Exit For
@@ -118,7 +118,9 @@ Public Class FormRecords
     Private Sub ButtonDelSelete_Click(sender As System.Object, e As System.EventArgs) Handles ButtonDelSelete.Click
         Try
             'DelSelete
-            LogList.Remove(MyShow)
+            ' Only a session taken out of LogList goes back, at its own place; the current session is not in it.
+            Dim Place As Integer = LogList.IndexOf(MyShow)
+            If Place >= 0 Then LogList.RemoveAt(Place)
             For Index As Integer = 0 To ListRecords.Items.Count - 1
                 If ListRecords.Items(Index).Checked Then
                     ' The record is rebuilt from the three shown cells only, so removal depends on
@@ -130,7 +132,7 @@ Public Class FormRecords
                     MyShow.Records.Remove(Record)
                 End If
             Next
-            LogList.Add(MyShow)
+            If Place >= 0 Then LogList.Insert(Place, MyShow)
 
             'Refresh
             RefreshRecords(SearchResult)
