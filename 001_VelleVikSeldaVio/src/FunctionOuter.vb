@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 
-Module FunctionOuter
+Public Module FunctionOuter
     Public Sub OpenSelectFile(ByVal FileName As String)
         Try
             ' The path is quoted so spaces survive; /select opens the folder with the file

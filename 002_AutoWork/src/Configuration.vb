@@ -7,6 +7,17 @@ Imports System.IO
 ''' program runs.
 ''' </summary>
 Public Class CASetting
+    ''' <summary>The kinds of automaton a setting can drive.</summary>
+    Public Enum CAType
+        FarmOwner
+        Fishery
+        MatchStealer
+        Shepherd
+        FishManager
+        Bartender
+        PetFights
+    End Enum
+
     #Region "Information"
     ''' <summary>Not to be written to configuration file</summary>
     Public RuntimeStatus As AutomatonStatus = AutomatonStatus.Offline
@@ -244,6 +255,13 @@ Public Class CASetting
 
     Public Owner As String
     Public Others As Object
+
+    ''' <summary>The pet a PetFights setting enters, as its Others element names it.</summary>
+    Public ReadOnly Property PetsId As String
+        Get
+            Return CStr(Others)
+        End Get
+    End Property
 #End Region
 
     ''' <summary>
@@ -286,6 +304,46 @@ Public Class CASetting
 
         Return Me
     End Function
+End Class
+
+Public Enum AutomatonStatus
+    Offline
+End Enum
+
+''' <summary>An automaton that runs the actions of one setting.</summary>
+Public Interface IAutomaton
+End Interface
+
+''' <summary>A comfort or abuse type: the id that is posted to the site, and the name the lists show.</summary>
+Public Class CAType
+    Public PostID As String
+    Public Name As String
+
+    Public Overrides Function ToString() As String
+        Return Name
+    End Function
+End Class
+
+''' <summary>The program's settings, kept in config.xml beside the program.</summary>
+Public Class AWConfiguration
+    Public LoginURL As String
+    ''' <summary>Seconds between two redraws of the timer list.</summary>
+    Public uiRefreshTick As Integer
+    Public InstantExcutingResetTimer As Boolean
+    Public AbuseTypes As New List(Of CAType)
+    Public ComfortTypes As New List(Of CAType)
+
+    Public Shared Function Read(path As String) As AWConfiguration
+        Using ReadOut As New StreamReader(path)
+            Return CType(New Serialization.XmlSerializer(GetType(AWConfiguration)).Deserialize(ReadOut), AWConfiguration)
+        End Using
+    End Function
+
+    Public Sub Save(path As String)
+        Using SaveIn As New StreamWriter(path)
+            Call New Serialization.XmlSerializer(GetType(AWConfiguration)).Serialize(SaveIn, Me)
+        End Using
+    End Sub
 End Class
 
 Module Initialization

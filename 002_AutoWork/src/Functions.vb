@@ -18,4 +18,24 @@ Module Functions
         End Try
         Return result
     End Function
+
+    ''' <summary>The name of the signed-in user's pet with this ID, or "" when there is none.</summary>
+    Public Function GetComboPetName(PetID As String) As String
+        Try
+            Return MyUser.Friendsell.GetPetByID(PetID).PetName
+        Catch ex As Exception
+            Return ""
+        End Try
+    End Function
+
+    ''' <summary>The contest total that the label names: 累计场次 the rounds, 累计奖励 the reward.</summary>
+    Public Function GetPetData(Datum As PetsDatum, key As String) As String
+        Select Case key
+            Case "累计场次: "
+                Return CStr(Datum.Rounds)
+            Case "累计奖励: "
+                Return CStr(Datum.Reward)
+        End Select
+        Return Nothing
+    End Function
 End Module

@@ -17,6 +17,9 @@ Module Variety
     Public IDA(0) As String
     Public AT(0), CT(0) As Integer
     Public InitRefresh As Boolean = True
+    ''' <summary>The shortest interval of a setting, in seconds.</summary>
+    Public Const MinTimer As Integer = 60
+    Public _PetsData As New PetsData
 
 End Module
 

@@ -246,6 +246,19 @@ Partial Public Class MainForm
         End Try
     End Sub
 
+    Private Sub ToolInstant_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolInstant.Click
+        ' AutoWorkThread runs InstantExcute on its next pass.
+        Instant = True
+    End Sub
+
+    Private Sub CheckInstant_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckInstant.CheckedChanged
+        Try
+            ' Kept in config, so InstantExcute reads it and closing saves it.
+            config.InstantExcutingResetTimer = CheckInstant.Checked
+        Catch ex As Exception
+        End Try
+    End Sub
+
     Private Sub ToolOffsetInput_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolOffsetInput.Click
         ToolOffsetInput.SelectAll()
     End Sub
@@ -268,10 +281,15 @@ Partial Public Class MainForm
         Try
             Dim res As String
             res = MyUser.Login(UserInfo(0), UserInfo(1), "http://www.renren.com/home")
+            ' A non-empty result is the reason sign-in failed: it is shown and nothing else happens.
+            If res <> "" Then
+                LabelLoginInfo.Text = res
+                Exit Sub
+            End If
             LabelLoginInfo.Text = "已登录"
             LabelNick.Text = "昵称: " & MyUser.NickName
             LabelUID.Text = "ID: " & MyUser.UserID
-            ' The pet list is fetched only after sign-in has returned without throwing.
+            ' The pet list is fetched only after sign-in has succeeded.
             RefreshPetList()
             ToolStart.Enabled = True
             ToolStop.Enabled = True
@@ -445,10 +463,11 @@ Partial Public Class MainForm
                 ' Each pet has its own Try, so one failing request does not stop the rest.
                 ' Intervals are ignored here, including those set to 0.
                 Try
+                    ' The timers start again from 0 only when 手动执行后重置计时 is on.
                     .Abuse(.MyPets(i).PetID, .MyPets(i).AbuseType.ToString)
-                    .MyPets(i).AdjustTimer(-1, 0)
+                    If config.InstantExcutingResetTimer Then .MyPets(i).AdjustTimer(-1, 0)
                     .Comfort(.MyPets(i).PetID, .MyPets(i).ComfortType.ToString)
-                    .MyPets(i).AdjustTimer(-1, 1)
+                    If config.InstantExcutingResetTimer Then .MyPets(i).AdjustTimer(-1, 1)
                 Catch ex As Exception
                 End Try
             Next
