@@ -35,6 +35,18 @@ Friend Module SiteUnderTest
         End SyncLock
     End Function
 
+    ''' <summary>When a modal window opens on this thread, hands it to Answer.</summary>
+    Public Sub AnswerDialog(Answer As Action(Of Form))
+        Dim Ticker As New Timer With {.Interval = 100}
+        AddHandler Ticker.Tick, Sub()
+                                    Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal)
+                                    If Dialog Is Nothing Then Exit Sub
+                                    Ticker.Stop()
+                                    Answer(Dialog)
+                                End Sub
+        Ticker.Start()
+    End Sub
+
     ''' <summary>Pumps this thread's window messages until the condition holds, ten seconds at most.</summary>
     Public Sub WaitFor(Condition As Func(Of Boolean))
         Dim Deadline As Date = Now.AddSeconds(10)

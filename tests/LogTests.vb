@@ -104,19 +104,15 @@ Public Class LogTests
         End Try
     End Sub
 
-    ''' <summary>Answers the next dialog that opens: checks the given types, then clicks the button.</summary>
+    ''' <summary>Answers the next filter dialog: checks the given types, then clicks the button.</summary>
     Private Sub AnswerFilter(Types As String(), Button As String)
-        Dim Ticker As New Timer With {.Interval = 100}
-        AddHandler Ticker.Tick, Sub()
-                                    Dim Dialog As FormFilter = Application.OpenForms.OfType(Of FormFilter)().FirstOrDefault()
-                                    If Dialog Is Nothing Then Exit Sub
-                                    Ticker.Stop()
-                                    For i As Integer = 0 To Dialog.ListTypes.Items.Count - 1
-                                        Dialog.ListTypes.SetItemChecked(i, Types.Contains(Dialog.ListTypes.Items(i)))
-                                    Next
-                                    If Button = "OK" Then Dialog.ButtonOK.PerformClick() Else Dialog.ButtonCancel.PerformClick()
-                                End Sub
-        Ticker.Start()
+        AnswerDialog(Sub(Form)
+                         Dim Dialog As FormFilter = CType(Form, FormFilter)
+                         For i As Integer = 0 To Dialog.ListTypes.Items.Count - 1
+                             Dialog.ListTypes.SetItemChecked(i, Types.Contains(Dialog.ListTypes.Items(i)))
+                         Next
+                         If Button = "OK" Then Dialog.ButtonOK.PerformClick() Else Dialog.ButtonCancel.PerformClick()
+                     End Sub)
     End Sub
 
     <Fact>
