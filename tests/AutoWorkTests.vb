@@ -2,8 +2,8 @@ Imports System.Net
 Imports System.Xml
 Imports AutoWork
 
-''' <summary>Starts the game site stand-in once for the whole run and sends every request to it.</summary>
-Friend Module SiteUnderTest
+''' <summary>The game site stand-in, started once for the whole run, and the waits that window tests need.</summary>
+Friend Module TestSupport
     Public Const Mail As String = "user@mail.example", Password As String = "pass1234"
     Private Started As Boolean = False
 
@@ -62,7 +62,7 @@ End Module
 Public Class AutoWorkTests
     <Fact>
     Public Sub SignInTakesTheUsersIdAndNicknameOrReturnsTheSitesMessage()
-        SiteUnderTest.Start()
+        TestSupport.Start()
         Dim Wrong As New UserBase
         Assert.Equal("登录帐号或密码错误", Wrong.Login(Mail, "not-it"))
         Assert.Equal("Unknown", Wrong.UserID)
@@ -99,7 +99,7 @@ Public Class AutoWorkTests
 
     <Fact>
     Public Sub ConfigurationIsReadAndSavedBack()
-        SiteUnderTest.Start()
+        TestSupport.Start()
         Dim Config As AWConfiguration = Variety.config
         Assert.Equal("http://www.renren.com/Login.do", Config.LoginURL)
         Assert.True(Config.AbuseTypes.Count > 0 AndAlso Config.ComfortTypes.Count > 0)

@@ -4,7 +4,7 @@ Imports AutoWork
 Public Class MainFormTests
     ''' <summary>This thread's main window, new and shown as the program starts it.</summary>
     Private Function ShowWindow() As MainForm
-        SiteUnderTest.Start()
+        TestSupport.Start()
         AutoWork.My.Forms.MainForm = Nothing
         Dim Window As MainForm = AutoWork.My.Forms.MainForm
         Window.Show()
