@@ -32,12 +32,20 @@ Public Class LogTests
         Return Application.OpenForms.OfType(Of MainForm)().Last()
     End Function
 
-    ''' <summary>Opens the detail window of the current session, the log window's last row.</summary>
-    Private Function OpenCurrentSession(Window As MainForm) As FormRecords
-        Window.ListRecord.Items(Window.ListRecord.Items.Count - 1).Selected = True
-        Window.ButtonShowLog.PerformClick()
-        Return Application.OpenForms.OfType(Of FormRecords)().Last()
-    End Function
+    ''' <summary>
+    ''' Starts a log with the given number of earlier sessions, opens the detail window of the current
+    ''' session (the log window's last row), runs Check on it, then closes the log window.
+    ''' </summary>
+    Private Sub WithCurrentSession(Earlier As Integer, Check As Action(Of FormRecords))
+        Dim Window As MainForm = OpenLogWindow(NewLog(Earlier))
+        Try
+            Window.ListRecord.Items(Window.ListRecord.Items.Count - 1).Selected = True
+            Window.ButtonShowLog.PerformClick()
+            Check(Application.OpenForms.OfType(Of FormRecords)().Last())
+        Finally
+            Window.Close()
+        End Try
+    End Sub
 
     Private Function Shown(Records As FormRecords) As String()
         Return Records.ListRecords.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(2).Text).OrderBy(Function(t) t).ToArray()
@@ -85,23 +93,19 @@ Public Class LogTests
 
     <Fact>
     Public Sub DetailWindowSearchesPlainAndByPattern()
-        Dim Window As MainForm = OpenLogWindow(NewLog(0))
-        Try
-            Dim Records As FormRecords = OpenCurrentSession(Window)
-            Dim Search = Function(Text As String, IsRegex As Boolean)
-                             Records.TextSearch.Text = Text
-                             Records.CheckRegex.Checked = IsRegex
-                             Records.ButtonSearch.PerformClick()
-                             Return Shown(Records)
-                         End Function
-            Assert.Equal({"disk full", "started", "stopped 42"}, Shown(Records))
-            Assert.Equal({"stopped 42"}, Search("stop", False))
-            Assert.Empty(Search("\d+$", False))
-            Assert.Equal({"stopped 42"}, Search("\d+$", True))
-            Assert.Empty(Search("(", True))
-        Finally
-            Window.Close()
-        End Try
+        WithCurrentSession(0, Sub(Records)
+                                  Dim Search = Function(Text As String, IsRegex As Boolean)
+                                                   Records.TextSearch.Text = Text
+                                                   Records.CheckRegex.Checked = IsRegex
+                                                   Records.ButtonSearch.PerformClick()
+                                                   Return Shown(Records)
+                                               End Function
+                                  Assert.Equal({"disk full", "started", "stopped 42"}, Shown(Records))
+                                  Assert.Equal({"stopped 42"}, Search("stop", False))
+                                  Assert.Empty(Search("\d+$", False))
+                                  Assert.Equal({"stopped 42"}, Search("\d+$", True))
+                                  Assert.Empty(Search("(", True))
+                              End Sub)
     End Sub
 
     ''' <summary>Answers the next filter dialog: checks the given types, then clicks the button.</summary>
@@ -118,49 +122,37 @@ Public Class LogTests
     <Fact>
     Public Sub FilterDialogShowsTheChosenTypesAndCancelChangesNothing()
         Variables.SelectedFilter = Nothing
-        Dim Window As MainForm = OpenLogWindow(NewLog(0))
-        Try
-            Dim Records As FormRecords = OpenCurrentSession(Window)
-            AnswerFilter({"Error"}, "OK")
-            Records.ButtonFilter.PerformClick()
-            Assert.Equal({"disk full"}, Shown(Records))
-            Assert.Equal({"Error"}, Variables.SelectedFilter)
+        WithCurrentSession(0, Sub(Records)
+                                  AnswerFilter({"Error"}, "OK")
+                                  Records.ButtonFilter.PerformClick()
+                                  Assert.Equal({"disk full"}, Shown(Records))
+                                  Assert.Equal({"Error"}, Variables.SelectedFilter)
 
-            AnswerFilter({"Event"}, "Cancel")
-            Records.ButtonFilter.PerformClick()
-            Assert.Equal({"disk full"}, Shown(Records))
-            Assert.Equal({"Error"}, Variables.SelectedFilter)
-        Finally
-            Window.Close()
-        End Try
+                                  AnswerFilter({"Event"}, "Cancel")
+                                  Records.ButtonFilter.PerformClick()
+                                  Assert.Equal({"disk full"}, Shown(Records))
+                                  Assert.Equal({"Error"}, Variables.SelectedFilter)
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub DeleteCheckedRemovesThoseRecordsAndKeepsTheSessionsOnce()
-        Dim Window As MainForm = OpenLogWindow(NewLog(1))
-        Try
-            Dim Records As FormRecords = OpenCurrentSession(Window)
-            Records.ListRecords.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text = "disk full").Checked = True
-            Records.ButtonDelSelete.PerformClick()
-            Assert.Equal({"started", "stopped 42"}, Shown(Records))
-            Assert.Equal(2, Variables.NowRecord.Records.Count)
-            Assert.Equal({"Earlier1"}, Variables.LogList.Select(Function(s) s.AppName))
-        Finally
-            Window.Close()
-        End Try
+        WithCurrentSession(1, Sub(Records)
+                                  Records.ListRecords.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text = "disk full").Checked = True
+                                  Records.ButtonDelSelete.PerformClick()
+                                  Assert.Equal({"started", "stopped 42"}, Shown(Records))
+                                  Assert.Equal(2, Variables.NowRecord.Records.Count)
+                                  Assert.Equal({"Earlier1"}, Variables.LogList.Select(Function(s) s.AppName))
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub CopyAllPutsEveryShownRowOnTheClipboard()
-        Dim Window As MainForm = OpenLogWindow(NewLog(0))
-        Try
-            Dim Records As FormRecords = OpenCurrentSession(Window)
-            Records.ButtonCopyAll.PerformClick()
-            Dim Lines As String() = Clipboard.GetText().Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
-            Assert.Equal(3, Lines.Length)
-            Assert.Matches("^\[\d\d:\d\d:\d\d\.\d\d\]\[Error\]disk full$", Lines.Single(Function(l) l.Contains("disk")))
-        Finally
-            Window.Close()
-        End Try
+        WithCurrentSession(0, Sub(Records)
+                                  Records.ButtonCopyAll.PerformClick()
+                                  Dim Lines As String() = Clipboard.GetText().Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
+                                  Assert.Equal(3, Lines.Length)
+                                  Assert.Matches("^\[\d\d:\d\d:\d\d\.\d\d\]\[Error\]disk full$", Lines.Single(Function(l) l.Contains("disk")))
+                              End Sub)
     End Sub
 End Class
