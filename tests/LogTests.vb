@@ -143,6 +143,12 @@ Public Class LogTests
                                   Assert.Equal({"started", "stopped 42"}, Shown(Records))
                                   Assert.Equal(2, Variables.NowRecord.Records.Count)
                                   Assert.Equal({"Earlier1"}, Variables.LogList.Select(Function(s) s.AppName))
+                                  Records.TextSearch.Text = "st"
+                                  Records.ButtonSearch.PerformClick()
+                                  Records.ListRecords.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text = "stopped 42").Checked = True
+                                  Records.ButtonDelSelete.PerformClick()
+                                  Assert.Equal({"started"}, Shown(Records))
+                                  Assert.Equal("started", Variables.NowRecord.Records.Single().LogText)
                               End Sub)
     End Sub
 

@@ -130,6 +130,7 @@ Public Class FormRecords
                     Record.LogType = ListRecords.Items(Index).SubItems(1).Text
                     Record.LogText = ListRecords.Items(Index).SubItems(2).Text
                     MyShow.Records.Remove(Record)
+                    SearchResult.Records.Remove(Record)
                 End If
             Next
             If Place >= 0 Then LogList.Insert(Place, MyShow)
