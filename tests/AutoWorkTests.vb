@@ -71,6 +71,8 @@ Public Class AutoWorkTests
         Assert.Equal("", User.Login(Mail, Password))
         Assert.Equal("10000001", User.UserID)
         Assert.Equal("测试用户", User.NickName)
+        Assert.Equal("", User.Login("other+1@mail.example", "o&t+h%e=r"))
+        Assert.Equal("10000002", User.UserID)
     End Sub
 
     <Fact>

@@ -46,9 +46,10 @@ Public Class UserBase
 
 
             'Prepare data
-            postString = String.Format("domain=renren.com&email={0}&origURL={1}&password={2}", UserMail, originURL, Password)
-            ' The form body is sent as GB2312 bytes, with the values inserted as given.
-            postData = Text.Encoding.GetEncoding("gb2312").GetBytes(postString)
+            Dim gb2312 As Text.Encoding = Text.Encoding.GetEncoding("gb2312")
+            postString = String.Format("domain=renren.com&email={0}&origURL={1}&password={2}", Web.HttpUtility.UrlEncode(UserMail, gb2312), Web.HttpUtility.UrlEncode(originURL, gb2312), Web.HttpUtility.UrlEncode(Password, gb2312))
+            ' The form body is sent as GB2312 bytes, with each value URL-encoded in GB2312.
+            postData = gb2312.GetBytes(postString)
 
             'Send request
             Dim NewRequest As HttpWebRequest = DirectCast(WebRequest.Create(loginURL), HttpWebRequest)
@@ -65,11 +66,11 @@ Public Class UserBase
             writeIn.Close()
 
             'Get Response
-            Dim WResponse As HttpWebResponse = DirectCast(NewRequest.GetResponse, HttpWebResponse)
-            Dim responseIn As Stream = WResponse.GetResponseStream()
-            Dim ResponseReader As New StreamReader(responseIn)
-            htmlvalue = ResponseReader.ReadToEnd()
-            WResponse.Close()
+            Using WResponse As HttpWebResponse = DirectCast(NewRequest.GetResponse, HttpWebResponse)
+                Dim responseIn As Stream = WResponse.GetResponseStream()
+                Dim ResponseReader As New StreamReader(responseIn)
+                htmlvalue = ResponseReader.ReadToEnd()
+            End Using
 
 
             ' The error text is matched against the page exactly, so any wording change on the

@@ -87,14 +87,14 @@ Public Module Site
         Context.Response.Close()
     End Sub
 
-    ''' <summary>The posted form, read as the program sends it: GB2312 bytes, values not escaped.</summary>
+    ''' <summary>The posted form, read as the program sends it: GB2312 bytes, values URL-encoded.</summary>
     Private Function ReadForm(Request As HttpListenerRequest) As Dictionary(Of String, String)
         Dim Form As New Dictionary(Of String, String)
         If Not Request.HasEntityBody Then Return Form
         Dim Text As String = New StreamReader(Request.InputStream, Encoding.GetEncoding("gb2312")).ReadToEnd()
         For Each Pair As String In Text.Split("&"c)
             Dim Parts As String() = Pair.Split(New Char() {"="c}, 2)
-            If Parts.Length = 2 Then Form(Parts(0)) = Parts(1)
+            If Parts.Length = 2 Then Form(Parts(0)) = Web.HttpUtility.UrlDecode(Parts(1), Encoding.GetEncoding("gb2312"))
         Next
         Return Form
     End Function
