@@ -18,11 +18,11 @@ Module ModuleNet
             myRequest.Method = "GET"
             myRequest.CookieContainer = cookie
             myRequest.UserAgent = "Mozilla/4.0 (compatible; MSIE 8.0; Windows NT 6.1; Trident/4.0; SLCC2; .NET CLR 2.0.50727; .NET CLR 3.5.30729; .NET CLR 3.0.30729; Media Center PC 6.0; Tablet PC 2.0; .NET4.0C; .NET4.0E)"
-            Dim objResponse As HttpWebResponse = DirectCast(myRequest.GetResponse(), HttpWebResponse)
-            ' The body is read as UTF-8 whatever charset the server declares.
-            Dim readStream As New StreamReader(objResponse.GetResponseStream())
-            htmls = readStream.ReadToEnd()
-            objResponse.Close()
+            Using objResponse As HttpWebResponse = DirectCast(myRequest.GetResponse(), HttpWebResponse)
+                ' The body is read as UTF-8 whatever charset the server declares.
+                Dim readStream As New StreamReader(objResponse.GetResponseStream())
+                htmls = readStream.ReadToEnd()
+            End Using
         Catch ex As Exception
             Message.AddError(ex.Message, "GET.Method")
         End Try
@@ -49,10 +49,10 @@ Module ModuleNet
             Dim requestStream As Stream = myRequest.GetRequestStream()
             requestStream.Write(myData, 0, myData.Length)
             requestStream.Close()
-            Dim objResponse As HttpWebResponse = DirectCast(myRequest.GetResponse(), HttpWebResponse)
-            Dim readStream As New StreamReader(objResponse.GetResponseStream())
-            htmls = readStream.ReadToEnd()
-            objResponse.Close()
+            Using objResponse As HttpWebResponse = DirectCast(myRequest.GetResponse(), HttpWebResponse)
+                Dim readStream As New StreamReader(objResponse.GetResponseStream())
+                htmls = readStream.ReadToEnd()
+            End Using
         Catch ex As Exception
 
         End Try
