@@ -169,6 +169,17 @@ Public Class MainFormTests
         Window.ToolRefresh.PerformClick()
         WaitFor(Function() Variety.MyUser.Friendsell.MyPets IsNot Listed AndAlso Pet(2).AbuseTimer >= 500)
         Assert.InRange(Pet(2).AbuseTimer, 500, 510)
+
+        ' With the site out of reach the refresh says so and leaves the timers alone.
+        Dim Site As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Try
+            Net.WebRequest.DefaultWebProxy = New Net.WebProxy("localhost", 1)
+            Window.ToolRefresh.PerformClick()
+            WaitFor(Function() Window.LabelLoginInfo.Text = "获取宠物列表时出现错误" AndAlso Not Variety.OnSystem)
+        Finally
+            Net.WebRequest.DefaultWebProxy = Site
+        End Try
+        Assert.InRange(Pet(2).AbuseTimer, 500, 510)
     End Sub
 
     <Fact>

@@ -88,8 +88,8 @@ Partial Public Class MainForm
 
     Private Sub ToolRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolRefresh.Click
         Try
-            ' The UI timer skips its ticks while this flag is set. Finally clears it even if the
-            ' snapshot throws.
+            ' The UI timer skips its ticks while this flag is set. RefreshBackWork clears it once the
+            ' timers are back; Catch clears it if the snapshot throws.
             OnSystem = True
             ' This snapshots the pets' IDs and timers so RefreshBackWork can put them back after
             ' the refetch. With zero pets, ReDim to -1 gives empty arrays and the restore loop
@@ -102,7 +102,6 @@ Partial Public Class MainForm
             Next
             RefreshPetList()
         Catch ex As Exception
-        Finally
             OnSystem = False
         End Try
 
@@ -297,6 +296,7 @@ Partial Public Class MainForm
             ToolOffset.Enabled = True
             ToolInstant.Enabled = True
         Catch ex As Exception
+            LabelLoginInfo.Text = "登录过程出现异常"
         End Try
 
     End Sub
@@ -346,8 +346,8 @@ Partial Public Class MainForm
     Public Sub RefreshBackWork()
         Try
             MyUser.Friendsell.GetInfo()
-            ' This is reached only if GetInfo did not throw, so after a failed fetch the restore
-            ' below still sees the old flag.
+            ' This is reached only if GetInfo did not throw. A failed fetch leaves MyPets and their
+            ' timers as they were, so it shows the error and skips the restore below.
             InitRefresh = False
             LabelLoginInfo.Text = "获取宠物列表完成"
             Dim dClickHandler As New dgRefreshPetList(AddressOf RefreshPetListInvoke)
@@ -355,7 +355,9 @@ Partial Public Class MainForm
             ' from this thread, which works only because cross-thread checks are off.
             Me.Invoke(dClickHandler)
         Catch ex As Exception
-
+            LabelLoginInfo.Text = ex.Message
+            OnSystem = False
+            Exit Sub
         End Try
         ' The first refresh has nothing to restore. Later ones match the saved IDs against the
         ' freshly fetched pets and pass the saved abuse (mode 0) and comfort (mode 1) timers back.
@@ -372,6 +374,8 @@ Partial Public Class MainForm
                 Next
             Next
         Catch ex As Exception
+        Finally
+            OnSystem = False
         End Try
     End Sub
 
