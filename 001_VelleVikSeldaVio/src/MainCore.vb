@@ -49,9 +49,8 @@ Public Class MainCore
             Dim aRecord As New StructureType.Record
             aRecord.LogType = rType
             aRecord.LogText = Content
-            ' TimeOfDay text is "hh:mm:ss.fffffff"; the first 11 characters keep hundredths, e.g.
-            ' "14:05:09.12".
-            aRecord.Time = Now.TimeOfDay.ToString.Substring(0, 11)
+            ' The time of day keeps hundredths, e.g. "14:05:09.12", also on a whole second.
+            aRecord.Time = Now.TimeOfDay.ToString("hh\:mm\:ss\.ff")
             Variables.NowRecord.Records.Add(aRecord)
         Catch ex As Exception
 

@@ -37,19 +37,20 @@ Public Class MainForm
             Dim sFileName As String = IO.Path.GetFileName(sPath)
 
             ' A 1x1 bitmap gives a Graphics used only for measuring text.
-            Dim g As Graphics = Graphics.FromImage(New Bitmap(1, 1))
+            Using Measure As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(Measure)
 
-            If g.MeasureString(sPath, LinkLog.Font).Width <= 580 Then
-                LinkLog.Text = sPath
-                Exit Sub
-            End If
+                If g.MeasureString(sPath, LinkLog.Font).Width <= 580 Then
+                    LinkLog.Text = sPath
+                    Exit Sub
+                End If
 
-            ' Drops five characters at a time from the end of the directory until
-            ' "directory...\file" fits in 580 pixels, so the file name always stays whole.
-            Do While g.MeasureString(sDirectory + "...\" + sFileName, LinkLog.Font).Width > 580
-                sDirectory = sDirectory.Substring(0, sDirectory.Length - 5)
-            Loop
-            LinkLog.Text = sDirectory + "...\" + sFileName
+                ' Drops five characters at a time from the end of the directory until
+                ' "directory...\file" fits in 580 pixels, so the file name always stays whole.
+                Do While g.MeasureString(sDirectory + "...\" + sFileName, LinkLog.Font).Width > 580
+                    sDirectory = sDirectory.Substring(0, sDirectory.Length - 5)
+                Loop
+                LinkLog.Text = sDirectory + "...\" + sFileName
+            End Using
         Catch ex As Exception
 
         End Try

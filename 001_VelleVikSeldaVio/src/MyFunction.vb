@@ -5,11 +5,10 @@ Friend Module MyFunction
             ' A missing file leaves LogList as it was, and any read or parse error is swallowed
             ' the same way.
             If Not IO.File.Exists(LogFile) Then Exit Sub
-            Dim ReadOut As IO.StreamReader
             Dim Stream As New Xml.Serialization.XmlSerializer(GetType(List(Of StructureType.RecordList)))
-            ReadOut = New IO.StreamReader(LogFile)
-            LogList = CType(Stream.Deserialize(ReadOut), List(Of StructureType.RecordList))
-            ReadOut.Close()
+            Using ReadOut As New IO.StreamReader(LogFile)
+                LogList = CType(Stream.Deserialize(ReadOut), List(Of StructureType.RecordList))
+            End Using
         Catch ex As Exception
         End Try
     End Sub
@@ -22,11 +21,10 @@ Friend Module MyFunction
             If Not IO.Directory.Exists(DirectoryName) Then
                 IO.Directory.CreateDirectory(DirectoryName)
             End If
-            Dim SaveIn As IO.StreamWriter
             Dim Stream As New Xml.Serialization.XmlSerializer(GetType(List(Of StructureType.RecordList)))
-            SaveIn = New IO.StreamWriter(LogFile)
-            Stream.Serialize(SaveIn, DirectCast(Saver, Object))
-            SaveIn.Close()
+            Using SaveIn As New IO.StreamWriter(LogFile)
+                Stream.Serialize(SaveIn, DirectCast(Saver, Object))
+            End Using
         Catch ex As Exception
         End Try
     End Sub
