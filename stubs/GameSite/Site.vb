@@ -91,10 +91,11 @@ Public Module Site
     Private Function ReadForm(Request As HttpListenerRequest) As Dictionary(Of String, String)
         Dim Form As New Dictionary(Of String, String)
         If Not Request.HasEntityBody Then Return Form
-        Dim Text As String = New StreamReader(Request.InputStream, Encoding.GetEncoding("gb2312")).ReadToEnd()
+        Dim GB2312 As Encoding = Encoding.GetEncoding("gb2312")
+        Dim Text As String = New StreamReader(Request.InputStream, GB2312).ReadToEnd()
         For Each Pair As String In Text.Split("&"c)
             Dim Parts As String() = Pair.Split(New Char() {"="c}, 2)
-            If Parts.Length = 2 Then Form(Parts(0)) = Web.HttpUtility.UrlDecode(Parts(1), Encoding.GetEncoding("gb2312"))
+            If Parts.Length = 2 Then Form(Parts(0)) = Web.HttpUtility.UrlDecode(Parts(1), GB2312)
         Next
         Return Form
     End Function
