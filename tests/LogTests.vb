@@ -139,14 +139,14 @@ Public Class LogTests
     Public Sub DeleteCheckedRemovesThoseRecordsAndKeepsTheSessionsOnce()
         WithCurrentSession(1, Sub(Records)
                                   Records.ListRecords.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text = "disk full").Checked = True
-                                  Records.ButtonDelSelete.PerformClick()
+                                  Records.ButtonDelSelected.PerformClick()
                                   Assert.Equal({"started", "stopped 42"}, Shown(Records))
                                   Assert.Equal(2, Variables.NowRecord.Records.Count)
                                   Assert.Equal({"Earlier1"}, Variables.LogList.Select(Function(s) s.AppName))
                                   Records.TextSearch.Text = "st"
                                   Records.ButtonSearch.PerformClick()
                                   Records.ListRecords.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text = "stopped 42").Checked = True
-                                  Records.ButtonDelSelete.PerformClick()
+                                  Records.ButtonDelSelected.PerformClick()
                                   Assert.Equal({"started"}, Shown(Records))
                                   Assert.Equal("started", Variables.NowRecord.Records.Single().LogText)
                               End Sub)

@@ -32,7 +32,7 @@ Partial Class FormRecords
         Me.MenuCopyText = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuCopyRow = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuCopyAll = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ButtonDelSelete = New System.Windows.Forms.Button()
+        Me.ButtonDelSelected = New System.Windows.Forms.Button()
         Me.ButtonCopyAll = New System.Windows.Forms.Button()
         Me.ButtonFilter = New System.Windows.Forms.Button()
         Me.TextSearch = New System.Windows.Forms.TextBox()
@@ -97,15 +97,15 @@ Partial Class FormRecords
         Me.MenuCopyAll.Size = New System.Drawing.Size(124, 22)
         Me.MenuCopyAll.Text = "复制全部"
         '
-        'ButtonDelSelete
+        'ButtonDelSelected
         '
-        Me.ButtonDelSelete.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.ButtonDelSelete.Location = New System.Drawing.Point(557, 351)
-        Me.ButtonDelSelete.Name = "ButtonDelSelete"
-        Me.ButtonDelSelete.Size = New System.Drawing.Size(75, 25)
-        Me.ButtonDelSelete.TabIndex = 1
-        Me.ButtonDelSelete.Text = "删除选中"
-        Me.ButtonDelSelete.UseVisualStyleBackColor = True
+        Me.ButtonDelSelected.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ButtonDelSelected.Location = New System.Drawing.Point(557, 351)
+        Me.ButtonDelSelected.Name = "ButtonDelSelected"
+        Me.ButtonDelSelected.Size = New System.Drawing.Size(75, 25)
+        Me.ButtonDelSelected.TabIndex = 1
+        Me.ButtonDelSelected.Text = "删除选中"
+        Me.ButtonDelSelected.UseVisualStyleBackColor = True
         '
         'ButtonCopyAll
         '
@@ -164,7 +164,7 @@ Partial Class FormRecords
         Me.ClientSize = New System.Drawing.Size(634, 404)
         Me.Controls.Add(Me.ListRecords)
         Me.Controls.Add(Me.ButtonFilter)
-        Me.Controls.Add(Me.ButtonDelSelete)
+        Me.Controls.Add(Me.ButtonDelSelected)
         Me.Controls.Add(Me.ButtonCopyAll)
         Me.Controls.Add(Me.TextSearch)
         Me.Controls.Add(Me.ButtonSearch)
@@ -190,7 +190,7 @@ Partial Class FormRecords
     Friend WithEvents ColumnTime As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnType As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnRecord As System.Windows.Forms.ColumnHeader
-    Friend WithEvents ButtonDelSelete As System.Windows.Forms.Button
+    Friend WithEvents ButtonDelSelected As System.Windows.Forms.Button
     Friend WithEvents ButtonCopyAll As System.Windows.Forms.Button
     Friend WithEvents ButtonFilter As System.Windows.Forms.Button
     Friend WithEvents ContextFunction As System.Windows.Forms.ContextMenuStrip

@@ -5,7 +5,6 @@ Public Class FormRecords
 #Region "Show Functions"
     Private Sub FormRecords_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         RefreshRecords(MyShow)
-        SearchResult = Nothing
         ' Until a search runs, SearchResult is the whole log, so filter and delete refreshes show
         ' every record.
         SearchResult = MyShow
@@ -44,18 +43,18 @@ Public Class FormRecords
             For Each Record In ShowList.Records
                 ' A record is shown only when its type equals an entry in SelectedFilter; an empty
                 ' SelectedFilter shows no rows.
-                Dim HaveCommom As Boolean = False
+                Dim HaveCommon As Boolean = False
 
                 '遍历所有需要展示的种类
                 For Each Filter As String In SelectedFilter
                     If Filter = Record.LogType Then
-                        HaveCommom = True
+                        HaveCommon = True
                         Exit For
                     End If
                 Next
 
                 '若包含任一项指定类别，则写入条目
-                If HaveCommom = True Then
+                If HaveCommon = True Then
                     Dim RecordItem As New ListViewItem
                     RecordItem.Text = Record.Time
                     RecordItem.SubItems.Add(Record.LogType)
@@ -115,9 +114,9 @@ Public Class FormRecords
 #End Region
 
 #Region "Delete Record"
-    Private Sub ButtonDelSelete_Click(sender As System.Object, e As System.EventArgs) Handles ButtonDelSelete.Click
+    Private Sub ButtonDelSelected_Click(sender As System.Object, e As System.EventArgs) Handles ButtonDelSelected.Click
         Try
-            'DelSelete
+            'DelSelected
             ' Only a session taken out of LogList goes back, at its own place; the current session is not in it.
             Dim Place As Integer = LogList.IndexOf(MyShow)
             If Place >= 0 Then LogList.RemoveAt(Place)

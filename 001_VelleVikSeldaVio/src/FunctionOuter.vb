@@ -20,22 +20,20 @@ Public Module FunctionOuter
 #Region "UseAero"
     Public Sub UseAero(ByVal FormHandle As IntPtr, ByVal pMargins As Margins)
         Try
-            Dim Enbaled As Boolean = False
+            Dim Enabled As Boolean = False
             ' Desktop composition only exists from Windows major version 6; older systems get no
             ' effect.
             If Environment.OSVersion.Version.Major >= 6 Then
                 'if call Dwm function when system doesnt support Aero, an exception would be thrown
                 'so checking here is required
-                Variables.DwmIsCompositionEnabled(Enbaled)
-                If Enbaled Then
+                Variables.DwmIsCompositionEnabled(Enabled)
+                If Enabled Then
                     'if Aero is enabled, let the dwm draw the form glass margin
                     Variables.DwmExtendFrameIntoClientArea(FormHandle, pMargins)
                 Else
-                    'get the form's width and height, then paint the form in the control color and reset its transparency key
-                    Dim size As System.Drawing.Size = Control.FromHandle(FormHandle).Size
+                    'paint the form in the control color and reset its transparency key
                     Control.FromHandle(FormHandle).BackColor = Color.FromKnownColor(KnownColor.Control)
-                    Dim keyColor As Color
-                    CType(Control.FromHandle(FormHandle), Form).TransparencyKey = keyColor
+                    CType(Control.FromHandle(FormHandle), Form).TransparencyKey = Color.Empty
                 End If
             End If
         Catch ex As Exception

@@ -7,7 +7,7 @@ Public Class MainCore
     Public Sub ShowForm()
         Try
             ' A new window is only opened when none is marked active.
-            If Not Variables.IsFormActived Then
+            If Not Variables.IsFormActive Then
                 Dim LogForm As New MainForm
                 LogForm.Show()
             End If

@@ -1,12 +1,12 @@
 Public Class MainForm
     Private Sub MainForm_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        IsFormActived = False
+        IsFormActive = False
     End Sub
 
     Private Sub MainForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Try
             SetLogLinkText(LogFileName)
-            IsFormActived = True
+            IsFormActive = True
             RefreshList()
             ' Setting Checked fires CheckedChanged, which writes the same TopMost value back.
             CheckTopMost.Checked = Me.TopMost

@@ -5,9 +5,9 @@ Friend Module MyFunction
             ' A missing file leaves LogList as it was, and any read or parse error is swallowed
             ' the same way.
             If Not IO.File.Exists(LogFile) Then Exit Sub
-            Dim Stream As New Xml.Serialization.XmlSerializer(GetType(List(Of StructureType.RecordList)))
+            Dim Serializer As New Xml.Serialization.XmlSerializer(GetType(List(Of StructureType.RecordList)))
             Using ReadOut As New IO.StreamReader(LogFile)
-                LogList = CType(Stream.Deserialize(ReadOut), List(Of StructureType.RecordList))
+                LogList = CType(Serializer.Deserialize(ReadOut), List(Of StructureType.RecordList))
             End Using
         Catch ex As Exception
         End Try
@@ -21,9 +21,9 @@ Friend Module MyFunction
             If Not IO.Directory.Exists(DirectoryName) Then
                 IO.Directory.CreateDirectory(DirectoryName)
             End If
-            Dim Stream As New Xml.Serialization.XmlSerializer(GetType(List(Of StructureType.RecordList)))
+            Dim Serializer As New Xml.Serialization.XmlSerializer(GetType(List(Of StructureType.RecordList)))
             Using SaveIn As New IO.StreamWriter(LogFile)
-                Stream.Serialize(SaveIn, DirectCast(Saver, Object))
+                Serializer.Serialize(SaveIn, Saver)
             End Using
         Catch ex As Exception
         End Try
@@ -32,10 +32,9 @@ Friend Module MyFunction
         'Save the Log file, if IsClosed = True, also write the current Record.
         Try
             If IsClosed Then
-                Dim Saver As New List(Of StructureType.RecordList)
-                ' Saver now refers to LogList itself, so NowRecord is also added to LogList, once
+                ' Saver refers to LogList itself, so NowRecord is also added to LogList, once
                 ' for every closed save.
-                Saver = LogList
+                Dim Saver As List(Of StructureType.RecordList) = LogList
                 Saver.Add(NowRecord)
                 WriteRecord(LogFileName, Saver)
             Else

@@ -22,7 +22,7 @@ Friend Module Variables
     Public LogList As New List(Of StructureType.RecordList)
     Public Filter As New List(Of String)
     Public SelectedFilter As List(Of String)
-    Public IsFormActived As Boolean = False
+    Public IsFormActive As Boolean = False
 End Module
 Public Class StructureType
     <Serializable()> _
