@@ -16,17 +16,17 @@ Friend Module TestSupport
         Free.Stop()
         GameSite.Site.Start(Port, Path.Combine(Folder, "users.xml"))
         WebRequest.DefaultWebProxy = New WebProxy("localhost", Port)
-        Variety.config = AWConfiguration.Read(Path.Combine(Folder, "config.xml"))
+        Variables.config = AWConfiguration.Read(Path.Combine(Folder, "config.xml"))
         Started = True
     End Sub
 
     ''' <summary>Signs in as the stand-in's user and fetches the pets, as MyUser.</summary>
     Public Function SignIn() As UserBase
         Start()
-        Variety.MyUser = New UserBase
-        Assert.Equal("", Variety.MyUser.Login(Mail, Password))
-        Variety.MyUser.Friendsell.GetInfo()
-        Return Variety.MyUser
+        Variables.MyUser = New UserBase
+        Assert.Equal("", Variables.MyUser.Login(Mail, Password))
+        Variables.MyUser.Friendsell.GetInfo()
+        Return Variables.MyUser
     End Function
 
     Public Function PostsSince(Count As Integer) As String()
@@ -102,7 +102,7 @@ Public Class AutoWorkTests
     <Fact>
     Public Sub ConfigurationIsReadAndSavedBack()
         TestSupport.Start()
-        Dim Config As AWConfiguration = Variety.config
+        Dim Config As AWConfiguration = Variables.config
         Assert.Equal("http://www.renren.com/Login.do", Config.LoginURL)
         Assert.True(Config.AbuseTypes.Count > 0 AndAlso Config.ComfortTypes.Count > 0)
         Dim Copy As String = Path.GetTempFileName()
@@ -139,12 +139,12 @@ Public Class AutoWorkTests
 
         Dim Fights As CASetting = Setting("<Setting ID=""b""><Type>PetFights</Type><Runtime>5</Runtime><Interval>10</Interval><Others>20000001</Others></Setting>")
         Assert.Equal({MinTimer, 10}, {Fights.Interval, Fights.Runtime})
-        Assert.Equal("宠物大赛支持", Fights.Localityed("Name"))
-        Assert.Equal("偷菜间隔: ", Fights.Localityed("Interval"))
-        Assert.Equal("10s ", Fights.SettingProgress(Fights.Localityed("Interval")))
-        Assert.Equal("参赛宠物: 阿花" & vbCrLf & "累计场次: 0" & vbCrLf & "累计奖励: 0", Fights.Localityed("Others"))
+        Assert.Equal("宠物大赛支持", Fights.Localized("Name"))
+        Assert.Equal("偷菜间隔: ", Fights.Localized("Interval"))
+        Assert.Equal("10s ", Fights.SettingProgress(Fights.Localized("Interval")))
+        Assert.Equal("参赛宠物: 阿花" & vbCrLf & "累计场次: 0" & vbCrLf & "累计奖励: 0", Fights.Localized("Others"))
         Fights.Others = "1"
-        Assert.StartsWith("参赛宠物: " & vbCrLf, Fights.Localityed("Others"))
+        Assert.StartsWith("参赛宠物: " & vbCrLf, Fights.Localized("Others"))
     End Sub
 
     <Fact>

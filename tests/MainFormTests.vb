@@ -20,14 +20,14 @@ Public Class MainFormTests
     Private Function SignedInWindow() As MainForm
         Dim Window As MainForm = ShowWindow()
         ' No timers from an earlier 刷新 to put back after this sign-in's fetch.
-        Variety.IDA = {}
+        Variables.SavedPetIDs = {}
         SignIn(Window, Password)
         WaitFor(Function() Window.ListPetsData.Items.Count = 3 AndAlso Window.ToolStart.Enabled)
         Return Window
     End Function
 
     Private Function Pet(Index As Integer) As PetBase
-        Return Variety.MyUser.Friendsell.MyPets(Index)
+        Return Variables.MyUser.Friendsell.MyPets(Index)
     End Function
 
     <Fact>
@@ -76,8 +76,8 @@ Public Class MainFormTests
 
     ''' <summary>Gives every pet the same intervals, and its timers the given seconds.</summary>
     Private Sub SetAll(AbuseInterval As Integer, ComfortInterval As Integer, Timers As Integer)
-        For Each p As PetBase In Variety.MyUser.Friendsell.MyPets
-            Variety.MyUser.Friendsell.SetPet(p.PetID, 3, 2, AbuseInterval, ComfortInterval)
+        For Each p As PetBase In Variables.MyUser.Friendsell.MyPets
+            Variables.MyUser.Friendsell.SetPet(p.PetID, 3, 2, AbuseInterval, ComfortInterval)
             p.AdjustTimer(-1, 0) : p.AdjustTimer(-1, 1)
             p.AdjustTimer(Timers, 0) : p.AdjustTimer(Timers, 1)
         Next
@@ -107,7 +107,7 @@ Public Class MainFormTests
         Pump(2.5)
         Window.ToolStop.PerformClick()
         Assert.Equal("开始", Window.ToolStart.Text)
-        Assert.False(Variety.GlobalTimer.IsAlive)
+        Assert.False(Variables.WorkThread.IsAlive)
         Assert.Equal({"abuse pet 20000002 type 3"}, PostsSince(Before))
         Assert.True(Pet(1).AbuseTimer < 10)
         Assert.Equal("未启用", Window.ListPetsData.Items(1).SubItems(3).Text)
@@ -118,7 +118,7 @@ Public Class MainFormTests
         Dim Window As MainForm = SignedInWindow()
         For Each Reset As Boolean In {True, False}
             Window.CheckInstant.Checked = Reset
-            Assert.Equal(Reset, Variety.config.InstantExcutingResetTimer)
+            Assert.Equal(Reset, Variables.config.InstantExcutingResetTimer)
             SetAll(0, 0, 300)
             Dim Before As Integer = GameSite.Site.Posts.Count
             Window.ToolStart.PerformClick()
@@ -126,7 +126,7 @@ Public Class MainFormTests
             WaitFor(Function() PostsSince(Before).Length = 6)
             Window.ToolStop.PerformClick()
             Assert.Contains("comfort pet 20000003 type 2", PostsSince(Before))
-            Assert.Equal(Not Reset, Variety.MyUser.Friendsell.MyPets.All(Function(p) p.AbuseTimer >= 300 AndAlso p.ComfortTimer >= 300))
+            Assert.Equal(Not Reset, Variables.MyUser.Friendsell.MyPets.All(Function(p) p.AbuseTimer >= 300 AndAlso p.ComfortTimer >= 300))
         Next
     End Sub
 
@@ -164,10 +164,10 @@ Public Class MainFormTests
     <Fact>
     Public Sub RefreshFetchesThePetsAgainAndKeepsTheirTimers()
         Dim Window As MainForm = SignedInWindow()
-        Dim Listed As List(Of PetBase) = Variety.MyUser.Friendsell.MyPets
+        Dim Listed As List(Of PetBase) = Variables.MyUser.Friendsell.MyPets
         Pet(2).AdjustTimer(500, 0)
         Window.ToolRefresh.PerformClick()
-        WaitFor(Function() Variety.MyUser.Friendsell.MyPets IsNot Listed AndAlso Pet(2).AbuseTimer >= 500)
+        WaitFor(Function() Variables.MyUser.Friendsell.MyPets IsNot Listed AndAlso Pet(2).AbuseTimer >= 500)
         Assert.InRange(Pet(2).AbuseTimer, 500, 510)
 
         ' With the site out of reach the refresh says so and leaves the timers alone.
@@ -175,7 +175,7 @@ Public Class MainFormTests
         Try
             Net.WebRequest.DefaultWebProxy = New Net.WebProxy("localhost", 1)
             Window.ToolRefresh.PerformClick()
-            WaitFor(Function() Window.LabelLoginInfo.Text = "获取宠物列表时出现错误" AndAlso Not Variety.OnSystem)
+            WaitFor(Function() Window.LabelLoginInfo.Text = "获取宠物列表时出现错误" AndAlso Not Variables.OnSystem)
         Finally
             Net.WebRequest.DefaultWebProxy = Site
         End Try

@@ -1,4 +1,4 @@
-Imports VelleVik.Log
+Imports VelleVik.SeldaVio
 Imports System.Xml
 Imports System.IO
 
@@ -49,7 +49,7 @@ Public Class CASetting
     ''' Returns the label text for a key and this Type. It returns Nothing for an unknown key, or
     ''' when the Type has no label for that key.
     ''' </summary>
-    Public ReadOnly Property Localityed(key As String) As String
+    Public ReadOnly Property Localized(key As String) As String
         Get
             Select Case key
                 Case "Name"
@@ -125,7 +125,7 @@ Public Class CASetting
     End Property
 
     ''' <summary>
-    ''' These keys must match the labels built in Localityed exactly, including the trailing colon
+    ''' These keys must match the labels built in Localized exactly, including the trailing colon
     ''' and space. Change both places together or the values go missing.
     ''' </summary>
     Public ReadOnly Property SettingProgress(key As String) As String
@@ -143,10 +143,10 @@ Public Class CASetting
     End Property
 
     ''' <summary>
-    ''' Extra labels shown next to those from Localityed. It returns Nothing where a Type has no
+    ''' Extra labels shown next to those from Localized. It returns Nothing where a Type has no
     ''' extra label, including every Type under "Name".
     ''' </summary>
-    Public ReadOnly Property LocalityedOffset(key As String) As String()
+    Public ReadOnly Property LocalizedOffset(key As String) As String()
         Get
             Select Case key
                 Case "Name"
@@ -272,8 +272,7 @@ Public Class CASetting
     Public Function FromXmlNode(source As XmlNode) As CASetting
 
         'These stuffs are necessary therefore messy.
-        Dim xmlid As XmlAttributeCollection = source.Attributes
-        For Each item As XmlAttribute In xmlid
+        For Each item As XmlAttribute In source.Attributes
             If item.Name = "ID" Then ID = item.Value
         Next
         ' With no ID attribute nothing else is read, and the caller gets Nothing.
@@ -353,16 +352,16 @@ Module Initialization
     ''' </summary>
     Public Sub Initialize()
         Try
-            Dim a As String = My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." _
+            Dim VerStr As String = My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." _
                 & My.Application.Info.Version.Build & "." & My.Application.Info.Version.Revision
-            Logger.InitLog(My.Application.Info.DirectoryPath & "\AutoWork.log", "AutoWork", "Evo", a, "Reminiscence")
+            Logger.InitLog(My.Application.Info.DirectoryPath & "\AutoWork.log", "AutoWork", "Evo", VerStr, "Reminiscence")
         Catch ex As Exception
         End Try
         Try
             Dim configlocation As String = My.Application.Info.DirectoryPath & "\config.xml"
             config = AWConfiguration.Read(configlocation)
         Catch ex As Exception
-            [AddError](ex.Message, "Reading Configuration")
+            AddError(ex.Message, "Reading Configuration")
         End Try
         ' InitUI catches its own errors, so a missing config shows up as an error message and the
         ' lists stay empty.
@@ -389,7 +388,7 @@ Module Initialization
                 .ToolOffsetMode.SelectedIndex = 0
             End With
         Catch ex As Exception
-            [AddError](ex.Message, "Initializing UI")
+            AddError(ex.Message, "Initializing UI")
         End Try
     End Sub
 

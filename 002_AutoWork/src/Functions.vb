@@ -1,12 +1,12 @@
 Module Functions
     ''' <summary>
     ''' Example: 3725 gives "1h 2m 5s " with a trailing space. Zero parts are skipped, so 0 gives ""
-    ''' unless Mainer is set.
+    ''' unless IsInterval is set.
     ''' </summary>
-    Public Function GetTimeRegular(sTime As Integer, Optional Mainer As Boolean = False) As String
+    Public Function GetTimeRegular(sTime As Integer, Optional IsInterval As Boolean = False) As String
         Dim result As String = ""
         Try
-            If Mainer And sTime = 0 Then Return "未启用"
+            If IsInterval And sTime = 0 Then Return "未启用"
             Dim hour As Integer = sTime \ 3600
             Dim minute As Integer = Int((sTime - hour * 3600) / 60)
             Dim second As Integer = sTime Mod 60
@@ -14,7 +14,7 @@ Module Functions
             If minute <> 0 Then result &= minute & "m "
             If second <> 0 Then result &= second & "s "
         Catch ex As Exception
-            [AddError](ex.Message, "GetTimeRegular")
+            AddError(ex.Message, "GetTimeRegular")
         End Try
         Return result
     End Function

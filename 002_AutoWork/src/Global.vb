@@ -1,6 +1,6 @@
 Imports VelleVik
 
-Module Variety
+Module Variables
 
     '全局变量定义
     Public Logger As New SeldaVio.MainCore
@@ -10,12 +10,12 @@ Module Variety
     Public MyUser As UserBase
     Public Instant As Boolean = False
     Public OnSystem As Boolean = False
-    Public LoginThread, GlobalTimer As Threading.Thread
+    Public LoginThread, WorkThread As Threading.Thread
     ''' <summary>
     ''' Each array starts with one element, at index 0.
     ''' </summary>
-    Public IDA(0) As String
-    Public AT(0), CT(0) As Integer
+    Public SavedPetIDs(0) As String
+    Public SavedAbuseTimers(0), SavedComfortTimers(0) As Integer
     Public InitRefresh As Boolean = True
     ''' <summary>The shortest interval of a setting, in seconds.</summary>
     Public Const MinTimer As Integer = 60
@@ -31,13 +31,13 @@ Module Message
     ''' </summary>
     Public Sub AddError(ErrorMessage As String, ePosition As String)
         Try
-            Variety.Logger.AddRecord("Error", "<" & ePosition & ">" & ErrorMessage)
+            Variables.Logger.AddRecord("Error", "<" & ePosition & ">" & ErrorMessage)
         Catch ex As Exception
         End Try
     End Sub
     Public Sub AddEvent(EventMessage As String)
         Try
-            Variety.Logger.AddRecord("Event", EventMessage)
+            Variables.Logger.AddRecord("Event", EventMessage)
         Catch ex As Exception
         End Try
     End Sub

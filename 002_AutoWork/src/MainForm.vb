@@ -1,6 +1,6 @@
 Imports System.Threading
 Imports System.Text.RegularExpressions
-Imports Variety
+Imports AutoWork.Variables
 
 Partial Public Class MainForm
     Public Delegate Sub dgRefreshPetList()
@@ -94,11 +94,11 @@ Partial Public Class MainForm
             ' This snapshots the pets' IDs and timers so RefreshBackWork can put them back after
             ' the refetch. With zero pets, ReDim to -1 gives empty arrays and the restore loop
             ' does nothing.
-            ReDim IDA(MyUser.Friendsell.MyPets.Count - 1), AT(MyUser.Friendsell.MyPets.Count - 1), CT(MyUser.Friendsell.MyPets.Count - 1)
+            ReDim SavedPetIDs(MyUser.Friendsell.MyPets.Count - 1), SavedAbuseTimers(MyUser.Friendsell.MyPets.Count - 1), SavedComfortTimers(MyUser.Friendsell.MyPets.Count - 1)
             For i As Integer = 0 To MyUser.Friendsell.MyPets.Count - 1
-                IDA(i) = MyUser.Friendsell.MyPets(i).PetID
-                AT(i) = MyUser.Friendsell.MyPets(i).AbuseTimer
-                CT(i) = MyUser.Friendsell.MyPets(i).ComfortTimer
+                SavedPetIDs(i) = MyUser.Friendsell.MyPets(i).PetID
+                SavedAbuseTimers(i) = MyUser.Friendsell.MyPets(i).AbuseTimer
+                SavedComfortTimers(i) = MyUser.Friendsell.MyPets(i).ComfortTimer
             Next
             RefreshPetList()
         Catch ex As Exception
@@ -113,9 +113,9 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub ToolStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStop.Click
         Try
-            If (Not GlobalTimer Is Nothing) AndAlso GlobalTimer.IsAlive Then
-                GlobalTimer.Abort()
-                GlobalTimer.Join()
+            If (Not WorkThread Is Nothing) AndAlso WorkThread.IsAlive Then
+                WorkThread.Abort()
+                WorkThread.Join()
             End If
 
             TimerUI.Enabled = False
@@ -131,8 +131,8 @@ Partial Public Class MainForm
             ' Renaming a caption breaks the switch.
             If ToolStart.Text = "开始" Then
                 Action = True
-                GlobalTimer = New Thread(AddressOf AutoWorkThread)
-                GlobalTimer.Start()
+                WorkThread = New Thread(AddressOf AutoWorkThread)
+                WorkThread.Start()
                 TimerUI.Enabled = True
                 ToolStart.Text = "暂停"
                 ToolStart.Image = My.Resources.pause
@@ -246,13 +246,13 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ToolInstant_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolInstant.Click
-        ' AutoWorkThread runs InstantExcute on its next pass.
+        ' AutoWorkThread runs InstantExecute on its next pass.
         Instant = True
     End Sub
 
     Private Sub CheckInstant_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckInstant.CheckedChanged
         Try
-            ' Kept in config, so InstantExcute reads it and closing saves it.
+            ' Kept in config, so InstantExecute reads it and closing saves it.
             config.InstantExcutingResetTimer = CheckInstant.Checked
         Catch ex As Exception
         End Try
@@ -350,10 +350,10 @@ Partial Public Class MainForm
             ' timers as they were, so it shows the error and skips the restore below.
             InitRefresh = False
             LabelLoginInfo.Text = "获取宠物列表完成"
-            Dim dClickHandler As New dgRefreshPetList(AddressOf RefreshPetListInvoke)
+            Dim RefreshHandler As New dgRefreshPetList(AddressOf RefreshPetListInvoke)
             ' The list rebuild is marshalled to the UI thread. The labels above are set straight
             ' from this thread, which works only because cross-thread checks are off.
-            Me.Invoke(dClickHandler)
+            Me.Invoke(RefreshHandler)
         Catch ex As Exception
             LabelLoginInfo.Text = ex.Message
             OnSystem = False
@@ -364,11 +364,11 @@ Partial Public Class MainForm
         ' Pets missing from the snapshot keep whatever GetInfo produced.
         Try
             If InitRefresh Then Exit Sub
-            For i As Integer = 0 To IDA.Length - 1
+            For i As Integer = 0 To SavedPetIDs.Length - 1
                 For j As Integer = 0 To MyUser.Friendsell.MyPets.Count - 1
-                    If IDA(i) = MyUser.Friendsell.MyPets(j).PetID Then
-                        MyUser.Friendsell.MyPets(j).AdjustTimer(AT(i), 0)
-                        MyUser.Friendsell.MyPets(j).AdjustTimer(CT(i), 1)
+                    If SavedPetIDs(i) = MyUser.Friendsell.MyPets(j).PetID Then
+                        MyUser.Friendsell.MyPets(j).AdjustTimer(SavedAbuseTimers(i), 0)
+                        MyUser.Friendsell.MyPets(j).AdjustTimer(SavedComfortTimers(i), 1)
                         Exit For
                     End If
                 Next
@@ -382,15 +382,13 @@ Partial Public Class MainForm
     Public Sub RefreshPetListInvoke()
         ListPets.BeginUpdate()
         ListPets.Items.Clear()
-        Dim nickbuffer As String
         For Each p As PetBase In MyUser.Friendsell.MyPets
             Try
                 Dim lt As New ListViewItem
                 lt.Text = p.PetName
                 With lt
                     .Tag = p.PetID
-                    nickbuffer = String.Format("{0}/{1}/{2}", p.MyValue, p.MyAsset, p.MyCash)
-                    .SubItems.Add(nickbuffer)
+                    .SubItems.Add(String.Format("{0}/{1}/{2}", p.MyValue, p.MyAsset, p.MyCash))
                     ListPets.Items.Add(lt)
                 End With
             Catch ex As Exception
@@ -410,7 +408,6 @@ Partial Public Class MainForm
                 If p.MyCash > 1000000 Then c = p.MyCash / 1000 & "K"
                 LabelMyInfo.Text = String.Format("身价/资产/现金: {0}/{1}/{2}", v, a, c)
             End If
-            p = Nothing
         Catch ex As Exception
         End Try
 
@@ -424,10 +421,9 @@ Partial Public Class MainForm
                 ' one more pass. Continue skips the one-second sleep.
                 If Instant Then
                     Instant = False
-                    InstantExcute()
+                    InstantExecute()
                     Continue While
                 End If
-                Dim cnt As Integer = 0
                 With MyUser.Friendsell
                     ' While paused the thread keeps polling but sends nothing.
                     If Action Then
@@ -438,7 +434,6 @@ Partial Public Class MainForm
                                 If .MyPets(i).AbuseTimer >= .MyPets(i).AbuseInterval Then
                                     .Abuse(.MyPets(i).PetID, .MyPets(i).AbuseType.ToString)
                                     .MyPets(i).AdjustTimer(-1, 0)
-                                    cnt += 1
                                     ' This spaces requests one second apart, so a pet due for both
                                     ' actions takes about two seconds.
                                     Threading.Thread.Sleep(1000)
@@ -448,7 +443,6 @@ Partial Public Class MainForm
                                 If .MyPets(i).ComfortTimer >= .MyPets(i).ComfortInterval Then
                                     .Comfort(.MyPets(i).PetID, .MyPets(i).ComfortType.ToString)
                                     .MyPets(i).AdjustTimer(-1, 1)
-                                    cnt += 1
                                     Threading.Thread.Sleep(1000)
                                 End If
                             End If
@@ -461,7 +455,7 @@ Partial Public Class MainForm
         End While
     End Sub
 
-    Public Sub InstantExcute()
+    Public Sub InstantExecute()
         With MyUser.Friendsell
             For i As Integer = 0 To .MyPets.Count - 1
                 ' Each pet has its own Try, so one failing request does not stop the rest.

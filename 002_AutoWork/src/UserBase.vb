@@ -28,7 +28,7 @@ Public Class UserBase
             originURL = origURL
             Return Login()
         Catch ex As Exception
-            Message.[AddError](ex.Message, "Login")
+            Message.AddError(ex.Message, "Login")
             Return False
         End Try
     End Function
@@ -110,7 +110,7 @@ Public Class UserBase
                 Return "用户信息异常"
             End If
         Catch ex As Exception
-            [AddError](ex.Message, "Login")
+            AddError(ex.Message, "Login")
             Return "登录过程出现异常"
         Finally
             'Initialize
